@@ -152,7 +152,7 @@ Module Module_MathConverter
 
         ' Add spaces to operators
         s = SpacesAroundOperators(s)
-        s = RemoveKeywords(s)
+        s = RemoveKeywords(" " & s & " ")
         s = ReplaceMultipleSpacesAndTabAndTrim(s)
 
         Dim vars() = ExtractVars(s)
@@ -353,7 +353,7 @@ Module Module_MathConverter
 
                 s = MathNotation_SetRegularSpacing_ForKeywords(s)
                 s = ReplaceLettersWithLongVars(s)
-                s = EnsureCleanVbNetNotation(s)
+                s = EnsureCleanVbNetNotation(" " & s & " ").Trim
                 s = AddMultiplySymbols(s)
 
                 str &= s & vbCrLf

@@ -18,4 +18,14 @@ Public Class Form1
         Save_INI()
     End Sub
 
+    Private Sub RichTextBox1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles RichTextBox1.KeyDown
+        ' F1 to F4 show the tables of TestFunctions1 to TestFunctions4.
+        Select Case e.KeyCode
+            Case Keys.F1 : TestFunctions1(RichTextBox1)
+            Case Keys.F2 : TestFunctions2(RichTextBox1)
+            Case Keys.F3 : TestFunctions3(RichTextBox1)
+            Case Keys.F4 : TestFunctions4(RichTextBox1)
+        End Select
+    End Sub
+
 End Class
