@@ -69,6 +69,12 @@ Public Class Form1Tests
     End Sub
 
     <Test>
+    Public Sub MicrosoftMathematics_AsksToInstallWhenAbsent_AndExamplesShipBesideTheProgram()
+        Assert.That(FormDriver.WithDialogs(Sub() F.btn_OpenMicrosoftMath.PerformClick()), [Is].EqualTo("MessageBoxForm"))
+        Assert.That(File.Exists(Path.Combine(Path.GetDirectoryName(GetType(Form1).Assembly.Location), "examples.txt")), [Is].True)
+    End Sub
+
+    <Test>
     Public Sub ContextMenu_EnablesItemsByState()
         Dim rtb As RichTextBox = F.RichTextBox3
         Dim cms As ContextMenuStrip = rtb.ContextMenuStrip

@@ -37,18 +37,21 @@ Public Class FormDriver
         Raise(c, name, New MouseEventArgs(MouseButtons.Left, 1, x, y, delta))
     End Sub
 
-    ' Runs action, and answers each dialog that it opens: the answer goes into its text box and
-    ' its default button is pressed. Returns the names of the dialogs seen.
+    ' Runs action, and answers each dialog that it opens: an input box gets the answer and its
+    ' default button is pressed; a message box is closed. Returns the names of the dialogs seen.
     Friend Shared Function WithDialogs(ByVal action As Action, Optional ByVal answer As String = "") As String
         Dim seen As String = ""
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
                                For Each d As Form In Application.OpenForms.Cast(Of Form).Where(Function(o) o IsNot Main AndAlso o.Visible).ToArray
                                    seen &= d.GetType.Name & " "
-                                   For Each c As Control In d.Controls
-                                       If TypeOf c Is TextBox Then c.Text = answer
-                                   Next
-                                   If d.AcceptButton IsNot Nothing Then d.AcceptButton.PerformClick() Else d.Close()
+                                   Dim box As TextBox = d.Controls.OfType(Of TextBox).FirstOrDefault
+                                   If box Is Nothing Then
+                                       d.Close()
+                                   Else
+                                       box.Text = answer
+                                       d.AcceptButton.PerformClick()
+                                   End If
                                Next
                            End Sub
         t.Start()

@@ -50,6 +50,20 @@ Public Class WolframTests
     End Sub
 
     <Test>
+    Public Sub Options_ApproximatedEnablesMoreDigits_AndTheWebPagesExcludeEachOther()
+        F.chk_Approximated.Checked = True
+        Assert.That(F.chk_MoreDigits.Enabled, [Is].True)
+        F.chk_Approximated.Checked = False
+        Assert.That(F.chk_MoreDigits.Enabled, [Is].False)
+        F.chk_WebHTML.Checked = True
+        F.chk_WebXML.Checked = True
+        Assert.That(F.chk_WebHTML.Checked, [Is].False)
+        F.chk_WebHTML.Checked = True
+        Assert.That(F.chk_WebXML.Checked, [Is].False)
+        F.chk_WebHTML.Checked = False
+    End Sub
+
+    <Test>
     Public Sub ClickInBox3_StopsWaiting()
         ' A server on this machine that takes the query and never answers.
         Dim silent As New TcpListener(IPAddress.Loopback, 0)
