@@ -355,6 +355,7 @@ Public Class Form1
         Dim n_row As Integer
         Dim n_col As Integer
         lv = CType(sender, ListView)
+        If (Not lv.ClientRectangle.Contains(e.Location)) Then Exit Sub
         n_row = GetListViewItemIndex(lv, e)
         n_col = GetListViewSubitemIndex(lv, e)
         If (n_row < 0) Then Exit Sub

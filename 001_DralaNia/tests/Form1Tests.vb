@@ -69,6 +69,15 @@ Public Class Form1Tests
     End Sub
 
     <Test>
+    Public Sub PressLeftOfTheList_ChangesNothing()
+        Translate("speed = distance / time")
+        Dim rows As String = FormDriver.ListRows
+        FormDriver.Mouse(F.ListView1, "OnMouseDown", -150, 20)
+        Assert.That(FormDriver.ListRows, [Is].EqualTo(rows))
+        Assert.That(F.RichTextBox2.Text, [Is].EqualTo("S = D / T"))
+    End Sub
+
+    <Test>
     Public Sub MicrosoftMathematics_AsksToInstallWhenAbsent_AndExamplesShipBesideTheProgram()
         Assert.That(FormDriver.WithDialogs(Sub() F.btn_OpenMicrosoftMath.PerformClick()), [Is].EqualTo("MessageBoxForm"))
         Assert.That(File.Exists(Path.Combine(Path.GetDirectoryName(GetType(Form1).Assembly.Location), "examples.txt")), [Is].True)

@@ -20,6 +20,7 @@ Public Class Form1
 
     Private Sub RichTextBox1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles RichTextBox1.KeyDown
         ' F1 to F4 show the tables of TestFunctions1 to TestFunctions4.
+        If (e.KeyCode >= Keys.F1 And e.KeyCode <= Keys.F4) Then RichTextBox1.Select(0, 0)
         Select Case e.KeyCode
             Case Keys.F1 : TestFunctions1(RichTextBox1)
             Case Keys.F2 : TestFunctions2(RichTextBox1)

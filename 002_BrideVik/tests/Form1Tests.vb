@@ -13,8 +13,8 @@ Public Class Form1Tests
         Application.DoEvents()
     End Sub
 
-    Private Function PressKey(ByVal k As Keys) As String()
-        F.RichTextBox1.Text = ""
+    Private Function PressKey(ByVal k As Keys, Optional ByVal afterSelectAll As Boolean = False) As String()
+        If afterSelectAll Then F.RichTextBox1.SelectAll() Else F.RichTextBox1.Text = ""
         GetType(Control).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F.RichTextBox1, {New KeyEventArgs(k)})
         Return F.RichTextBox1.Lines.Select(Function(l) String.Join(" ", l.Split({" "c}, StringSplitOptions.RemoveEmptyEntries))).ToArray
     End Function
@@ -36,6 +36,12 @@ Public Class Form1Tests
         Assert.That(PressKey(Keys.F3), Has.Member("100.0 194.5 100.8 100.0 100.0"))
         Assert.That(PressKey(Keys.F4), Has.Member("100.0 194.5 100.0 100.0 100.0"))
         Assert.That(PressKey(Keys.F1), Has.Member("50.0 224.0 50.0 284.0 50.0"))
+    End Sub
+
+    <Test>
+    Public Sub FunctionKeys_AfterSelectingTheWholeTable_ShowTheirTables()
+        Assert.That(PressKey(Keys.F2, True), Has.Member("1000.0 476.0 1000.0 -130.0 1000.0"))
+        Assert.That(PressKey(Keys.F1, True), Has.Member("50.0 224.0 50.0 284.0 50.0"))
     End Sub
 
     <Test>
