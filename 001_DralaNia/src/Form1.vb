@@ -266,7 +266,7 @@ Public Class Form1
         s3 = " " + Microsoft.VisualBasic.Left(s, i)
         s3 = " " + TranslateToMathNotation(s3).Trim() + " "
 
-        s4 = s.Trim().Substring(i + 1)
+        s4 = s.Substring(i + 1)
         ' The right side is wrapped in parentheses to keep its precedence. Substituting x = a + b
         ' into x*2 gives (a + b)*2.
         s4 = " (" + TranslateToMathNotation(s4).Trim() + ") "

@@ -208,7 +208,7 @@ Module Module_MathConverter
         For Each item As String In parts
             ' Numbers and repeated names are skipped; names keep the order of their first
             ' appearance.
-            If Not IsNumeric(item) AndAlso Not ArrayContainsString(res, item) Then
+            If item <> "" AndAlso Not IsNumeric(item) AndAlso Not ArrayContainsString(res, item) Then
                 ReDim Preserve res(res.Length)
                 res(res.Length - 1) = item
             End If

@@ -9,8 +9,10 @@ Module Module_Web
         Dim List As String = ""
 
         Try
-            Dim w8 As New WebClient
-            Dim response As String = w8.DownloadString(url)
+            Dim response As String
+            Using w8 As New WebClient
+                response = w8.DownloadString(url)
+            End Using
 
             Dim pos As Integer
             Dim bpos As Integer

@@ -25,6 +25,9 @@ Public Class Form1Tests
         Translate("speed = distance / time")
         Assert.That(F.RichTextBox2.Text, [Is].EqualTo("S = D / T"))
         Assert.That(FormDriver.ListRows, [Is].EqualTo("D distance, S speed, T time"))
+        Translate("= Math.PI")
+        Assert.That(F.RichTextBox2.Text, [Is].EqualTo("= π"))
+        Assert.That(FormDriver.ListRows, [Is].Empty)
     End Sub
 
     <Test>
@@ -45,6 +48,10 @@ Public Class Form1Tests
         Assert.That(F.RichTextBox1.Text, [Is].EqualTo("speed = ( speed * time ) / time"))
         Assert.That(F.RichTextBox2.Text, [Is].EqualTo("S = ( S * T ) / T"))
         StringAssert.StartsWith("The variable ""D"" has been substituted", F.RichTextBox3.Text)
+        Translate("speed = distance / time")
+        F.RichTextBox4.Text = vbTab & "  distance = speed * time"
+        F.btn_Test.PerformClick()
+        Assert.That(F.RichTextBox1.Text, [Is].EqualTo("speed = ( speed * time ) / time"))
     End Sub
 
     <Test>

@@ -14,6 +14,7 @@ Public Class MathConverterTests
     <Test>
     Public Sub ParseIdentifiers_RemovesKeywordsAndNumbers_AndSortsLongestFirst()
         Assert.That(Letters("y = Math.Sqrt(radius) * Math.PI + Log10(x) - 2.5 * Exp(rate)"), [Is].EqualTo("A radius, R rate, y y, x x"))
+        Assert.That(Letters("Math.Sqrt(radius) * Math.PI"), [Is].EqualTo("R radius"))
     End Sub
 
     <Test>
