@@ -61,9 +61,8 @@ Module Module_MathConverter
     Friend Sub AddIdentifiersToListView(ByRef lv As ListView)
         lv.Items.Clear()
         For i = 0 To Identifiers.Length - 1
-            Dim j As Integer = i
-            lv.Items.Add("     " & Identifiers(j).Letter)
-            lv.Items(i).SubItems.Add(Identifiers(j).LongName)
+            lv.Items.Add("     " & Identifiers(i).Letter)
+            lv.Items(i).SubItems.Add(Identifiers(i).LongName)
         Next
 
     End Sub
@@ -76,9 +75,8 @@ Module Module_MathConverter
     Friend Function GetIdentifiersAsString() As String
         GetIdentifiersAsString = ""
         For i = 0 To Identifiers.Length - 1
-            Dim j As Integer = i
             GetIdentifiersAsString = GetIdentifiersAsString _
-             & "Identifier= " & Identifiers(j).Letter & " " & Identifiers(j).LongName & vbCrLf
+             & "Identifier= " & Identifiers(i).Letter & " " & Identifiers(i).LongName & vbCrLf
         Next
     End Function
 
@@ -257,19 +255,18 @@ Module Module_MathConverter
     Private Sub AssignSingleLettersToIdentifiers()
         ' The pool leaves out e, which becomes Math.E on the way back, and n, which appears in the
         ' stripped 2πn term. It holds 23 letters, and fallbacks are taken from it in order.
-        Dim starVars As String() = {"a", "b", "c", "d", "f", "g", "h", "j", "k", "l", "m", "o", "p", "q", "r", "s", "t", "u", "v", "w", "x", "y", "z"}
+        Dim letterPool As String() = {"a", "b", "c", "d", "f", "g", "h", "j", "k", "l", "m", "o", "p", "q", "r", "s", "t", "u", "v", "w", "x", "y", "z"}
 
-        Dim slot As Integer = 0
-        Dim starVar As Integer = 0
+        Dim poolIndex As Integer = 0
         For i = Identifiers.Length - 1 To 0 Step -1
 
             Dim firstLetterLower As String = Identifiers(i).LongName.Substring(0, 1).ToLower
             Do
                 If Not IdentifierSingleLetterExists(firstLetterLower) And
-                 starVars.Contains(firstLetterLower) Then Exit Do
+                 letterPool.Contains(firstLetterLower) Then Exit Do
 
-                firstLetterLower = starVars(starVar)
-                starVar += 1
+                firstLetterLower = letterPool(poolIndex)
+                poolIndex += 1
 
             Loop
             ' Only x, y and z stay lower case; every other letter is stored upper case.
