@@ -363,7 +363,6 @@ Public Class Form1
             ' --- change single letter ---
             Dim pt As Point
             Dim s As String
-            Dim li As ListViewItem
             pt = lv.Location
             ' This places the input box near the clicked row, 200 px to the left of the list.
             pt.Y = pt.Y + lv.Items(n_row).Position.Y + 12
@@ -394,7 +393,6 @@ Public Class Form1
             End If
 
 
-            li = lv.Items(n_row)
             SetLetterToIdentifierArray(n_row, s)
             SetSingleLetterToListView(n_row, s)
             SetTextUsingUndo(RichTextBox2, TranslateToMathNotation(GetTextWithCRLF(RichTextBox1)))
@@ -436,7 +434,6 @@ Public Class Form1
 
     Private Function GetListViewSubitemIndex(lv As ListView, e As MouseEventArgs) As Integer
         Dim hit_test As ListViewHitTestInfo
-        Dim subitem_index As Integer
 
         ' Get the subitem index.
         hit_test = lv.HitTest(e.X, e.Y)
@@ -445,8 +442,7 @@ Public Class Form1
         Else
             ' Index 0 is the letter column, and the caller treats any other index as the
             ' identifier column.
-            subitem_index = hit_test.Item.SubItems.IndexOf(hit_test.SubItem)
-            GetListViewSubitemIndex = subitem_index
+            GetListViewSubitemIndex = hit_test.Item.SubItems.IndexOf(hit_test.SubItem)
         End If
     End Function
 #End Region

@@ -144,8 +144,7 @@ Module Module_SaveLoad
     ' Save INI to disk
     '=====================================================================================
     Private Function AssemblyName() As String
-        Dim N As String = Reflection.Assembly.GetExecutingAssembly.GetName.Name
-        Return N
+        Return Reflection.Assembly.GetExecutingAssembly.GetName.Name
     End Function
     Friend Sub Save_INI()
         Dim sw As StreamWriter

@@ -132,8 +132,7 @@ Module Module_Utils
 
     '=== GET TEXTWITH CRLF AS END OF LINE ================================================
     Friend Function GetTextWithCRLF(ByVal rtb As RichTextBox) As String
-        Dim s As String = ""
-        s = rtb.Text
+        Dim s As String = rtb.Text
         ' RichTextBox uses LF, and removing CR first stops CRLF from becoming CR CR LF.
         s = s.Replace(vbCr, "")
         s = s.Replace(vbLf, vbCrLf)

@@ -10,8 +10,8 @@ Module Module_Web
 
         Try
             Dim response As String
-            Using w8 As New WebClient
-                response = w8.DownloadString(url)
+            Using client As New WebClient
+                response = client.DownloadString(url)
             End Using
 
             Dim pos As Integer
