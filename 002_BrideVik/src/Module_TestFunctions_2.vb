@@ -47,33 +47,33 @@ Module Module_TestFunctions_2
     '----------------------------------------------------------------------------------------------- TO PIXEL - Linear
     Private Function ValueToLinY(ByVal value As Double) As Single
         Dim yPix As Single
-        Dim ww As Integer = hpix - BorderUp - BorderDown
+        Dim hY As Integer = hpix - BorderUp - BorderDown
         ' Pixel Y grows downward, so Ymin lands on 560 and Ymax on BorderUp (8). Value 50 gives
         ' 560-0.5*552 = 284. Ymax equal to Ymin divides by zero.
         value = (value - Ymin) / (Ymax - Ymin)
-        yPix = hpix - BorderDown - value * ww
+        yPix = hpix - BorderDown - value * hY
         Return yPix
     End Function
 
     Private Function LinYToValue(ByVal Y As Double) As Double
         ' Ricorda y+ e` in basso, y- in alto
-        Dim ww As Integer = hpix - BorderUp - BorderDown
-        Return (Ymax * (hpix - BorderDown - Y) + Ymin * (Y - BorderUp)) / ww
+        Dim hY As Integer = hpix - BorderUp - BorderDown
+        Return (Ymax * (hpix - BorderDown - Y) + Ymin * (Y - BorderUp)) / hY
     End Function
     Private Function ValueToLinX(ByVal value As Double) As Single
         Dim xPix As Single
-        Dim ww As Integer = wpix - BorderLeft - BorderRight
+        Dim wX As Integer = wpix - BorderLeft - BorderRight
         value = (value - Xmin) / (Xmax - Xmin)
         ' Value 50 gives 56+0.5*336 = 224. Values past Xmax, such as 1000, are not clamped and
         ' fall outside the plot area.
-        xPix = BorderLeft + value * ww
+        xPix = BorderLeft + value * wX
         Return xPix
     End Function
 
 
     Private Function LinXToValue(ByVal X As Double) As Double
-        Dim ww As Integer = wpix - BorderLeft - BorderRight
-        Return (Xmax * (X - BorderLeft) + Xmin * (wpix - BorderRight - X)) / ww
+        Dim wX As Integer = wpix - BorderLeft - BorderRight
+        Return (Xmax * (X - BorderLeft) + Xmin * (wpix - BorderRight - X)) / wX
     End Function
 
 
@@ -85,34 +85,34 @@ Module Module_TestFunctions_2
         If value <= 0 Then Return -999
 
         Dim yPix As Single
-        Dim ww As Integer = hpix - BorderUp - BorderDown
+        Dim hY As Integer = hpix - BorderUp - BorderDown
         ' With 0.01..100, value 1 gives 8+0.5*552 = 284.
-        yPix = BorderUp + ww * (1 - Math.Log(Ymin / value) / Math.Log(Ymin / Ymax))
+        yPix = BorderUp + hY * (1 - Math.Log(Ymin / value) / Math.Log(Ymin / Ymax))
 
         Return yPix
     End Function
 
     Private Function LogYToValue(ByVal Y As Double) As Double
         ' Ricorda y+ e` in basso, y- in alto
-        Dim ww As Integer = hpix - BorderUp - BorderDown
-        ' Ymax^(1-t)*Ymin^t with t = (Y-BorderUp)/ww, the inverse of ValueToLogY.
-        Return Math.Pow(Ymax, BorderUp / ww - Y / ww + 1) * Math.Pow(Ymin, Y / ww - BorderUp / ww)
+        Dim hY As Integer = hpix - BorderUp - BorderDown
+        ' Ymax^(1-t)*Ymin^t with t = (Y-BorderUp)/hY, the inverse of ValueToLogY.
+        Return Math.Pow(Ymax, BorderUp / hY - Y / hY + 1) * Math.Pow(Ymin, Y / hY - BorderUp / hY)
     End Function
     Private Function ValueToLogX(ByVal value As Double) As Single
         If Xmin < 0.001 Then Xmin = 0.001
         If value <= 0 Then Return -999
 
         Dim xPix As Single
-        Dim ww As Integer = wpix - BorderLeft - BorderRight
+        Dim wX As Integer = wpix - BorderLeft - BorderRight
         ' X grows with the value. With 0.01..100, value 1 gives 56+0.5*336 = 224.
-        xPix = BorderLeft + ww * (Math.Log(Xmin / value) / Math.Log(Xmin / Xmax))
+        xPix = BorderLeft + wX * (Math.Log(Xmin / value) / Math.Log(Xmin / Xmax))
 
         Return xPix
     End Function
 
     Private Function LogXToValue(ByVal X As Double) As Double
-        Dim ww As Integer = wpix - BorderLeft - BorderRight
-        Return (Math.Pow(Xmax, X / ww - BorderLeft / ww) * Math.Pow(Xmin, BorderLeft / ww - X / ww + 1))
+        Dim wX As Integer = wpix - BorderLeft - BorderRight
+        Return (Math.Pow(Xmax, X / wX - BorderLeft / wX) * Math.Pow(Xmin, BorderLeft / wX - X / wX + 1))
     End Function
 
 
