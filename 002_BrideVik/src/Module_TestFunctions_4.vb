@@ -18,7 +18,7 @@ Module Module_TestFunctions_4
     End Function
 
 
-    Private Function YtoValue_WorkingOK(ByVal y As Double) As Double
+    Private Function YtoValue_WithErrors(ByVal y As Double) As Double
         Dim val As Double
         y = PictureHeight - y - 8
         y = y / (PictureHeight - 8)
