@@ -1,7 +1,7 @@
 Option Explicit On
 
 Module Module_TestFunctions_1
-    '[x] Test the Value to Y and Y To value translations
+    ' Test the Value to Y and Y To value translations
 
     Private TestValues() As Double = {0.1, 1, 2, 5, 10, 20, 50, 100, 1000}
     ''' <summary>
